@@ -66,6 +66,10 @@ Partial Module CodeAlg
     Public WithEvents WinMain0FormCodeICAO0 As New runLb
     Public WithEvents WinMain0FormTimeGMT0 As New runLb
     Public WithEvents WinMain0FormHSee0 As New runLb
+End Module
+
+Module CodeAlgInstances
+
     ''' <summary>
     ''' From here on no field is WithEvents, so Handles cannot target these. Any event on them has
     ''' to be wired with AddHandler.
