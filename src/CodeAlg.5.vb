@@ -22,6 +22,7 @@ Partial Module CodeAlg
             ' The flag is compared with UCase on both sides, so "да" and "ДА" also mark the main
             ' form. The Disposed handler reads the same flag through DaOrNet instead.
             If UCase(WinMain0WinMain0.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
+                proj.isCLOSING = True
                 WinMain0WinMain0.Hide()
                 Application.Exit()
             Else

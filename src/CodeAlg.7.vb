@@ -44,31 +44,31 @@ Partial Module CodeAlg
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("NNE")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ССЗ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ССВ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("NE")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "СЗ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "СВ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("ENE")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЗСЗ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ВСВ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("E")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "З"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "В"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("ESE")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЗЮЗ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ВЮВ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("SE")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЮЗ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЮВ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("SSE")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЮЮЗ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЮЮВ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("S")) Then
 
@@ -76,31 +76,31 @@ Partial Module CodeAlg
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("SSW")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЮЮВ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЮЮЗ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("SW")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЮВ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЮЗ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("WSW")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ВЮВ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЗЮЗ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("W")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "В"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "З"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("WNW")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ВСВ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ЗСЗ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("NW")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "СВ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "СЗ"
 
             ElseIf peremens.returnBoolean(UCase(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text) = UCase("NNW")) Then
 
-                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ССВ"
+                peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = "ССЗ"
 
             End If
 

@@ -4,7 +4,7 @@ Partial Module CodeAlg
     <STAThread>
     Sub Main()
         InitializeComponent()
-        Application.Run(WinMain0WinMain0)
+        System.Windows.Forms.Application.Run(WinMain0WinMain0)
     End Sub
 
     Sub InitializeComponent()

@@ -68,7 +68,7 @@ Public Class proj
     ''' <summary>"Window.Object" names the field Window0Object0 of CodeAlg, with spaces written as "_".</summary>
     Public Function GetObjFromUniqName(name As String) As Object
         Dim field = name.Replace(" ", "_").Replace(".", "0") & "0"
-        Return GetType(CodeAlg).GetProperty(field, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.IgnoreCase).GetValue(Nothing)
+        Return GetType(CodeAlg).GetProperty(field, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static).GetValue(Nothing)
     End Function
 
 End Class
@@ -110,4 +110,23 @@ Public Class Props
         Return Math.Abs(ToDouble(value))
     End Function
 
+End Class
+
+''' <summary>
+''' The handlers' Application.Exit. While it runs, it raises FormClosing and Disposed on every window,
+''' and their handlers call it again: .NET's Exit ignores such a call, Mono's starts over and never ends.
+''' This one ignores it on both.
+''' </summary>
+Public NotInheritable Class Application
+    Private Shared Exiting As Boolean
+
+    Public Shared Sub [Exit]()
+        If Exiting Then Return
+        Exiting = True
+        Try
+            System.Windows.Forms.Application.Exit()
+        Finally
+            Exiting = False
+        End Try
+    End Sub
 End Class
