@@ -48,7 +48,7 @@ Public Module peremens
     ''' <summary>A path that begins with "\" lies under the program's folder; "\" separates folders
     ''' on every system.</summary>
     Public Function FullPath(put As String) As String
-        If put.StartsWith("\") Then put = AppDomain.CurrentDomain.BaseDirectory & put.Substring(1)
+        If put.StartsWith("\") Then put = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, put.Substring(1))
         Return put.Replace("\"c, Path.DirectorySeparatorChar)
     End Function
 
