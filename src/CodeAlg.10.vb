@@ -25,8 +25,10 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
         Dim Sobyt As New PropertysSobyt(WinAddEdit0ButtonAddEdit0.MyObj, e, Nothing, "Клик")
         Dim values As New List(Of Object)
+        ' An empty field is no value, as in the rows the base ships with.
         For Each pole In PolyaAddEdit
-            values.Add(RunProj.GetObjFromUniqName("WinAddEdit.Form" & pole).Props.Text)
+            Dim text As String = RunProj.GetObjFromUniqName("WinAddEdit.Form" & pole).Props.Text
+            values.Add(If(text = "", DBNull.Value, CObj(text)))
         Next
         If returnBoolean(RunProj.GetObjFromUniqName("WinAddEdit.WinAddEdit").Props.Tag = "add") Then
             RunProj.GetObjFromUniqName("WinMain.Table").Props.SQLqueryinto("access", RunProj.GetObjFromUniqName("WinMain.MemoryBD").Props.Value, "INSERT INTO base (" & String.Join(", ", PolyaAddEdit) & ") VALUES (" & String.Join(", ", Enumerable.Repeat("?", 25)) & ")", values.ToArray())

@@ -130,7 +130,7 @@ Public Class AppTests
         Assert.False(Run(Function() CodeAlg.WinAddEdit0WinAddEdit0.Visible))
         Find(WinMain0RadioFindIATA0, "VKO")
         Assert.Equal("Внуково|VKO|UUWW|+3|209 м.|Россия|Москва|55°35'29'' С.Ш., 37°15'41'' В.Д.|01/19|3060 м.|бетон|", Card())
-        Assert.Equal("RU", Run(Function() CodeAlg.WinMain0Table0.Itemvalue(0, 7)))
+        Assert.Equal("RU| м.", Run(Function() CodeAlg.WinMain0Table0.Itemvalue(0, 7) & "|" & WinMain0TextRunL20.Text))
     End Sub
 
     <Fact>
