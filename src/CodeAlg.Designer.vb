@@ -128,9 +128,9 @@ Partial Module CodeAlg
             Lay(WinAddEdit0WinAddEdit0, Obj("WinAddEdit.FormRunN" & n), 335, 8 + 30 * n, 80, 24)
             Lay(WinAddEdit0WinAddEdit0, Obj("WinAddEdit.FormRunL" & n), 420, 8 + 30 * n, 80, 24)
             Lay(WinAddEdit0WinAddEdit0, Obj("WinAddEdit.FormRunM" & n), 505, 8 + 30 * n, 90, 24)
-            RunProj.GetObjFromUniqName("WinAddEdit.FormRunL" & n).AllowedChars = "0123456789.+-"
         Next
-        For Each field In {WinAddEdit0FormGMT0, WinAddEdit0FormSee0, WinAddEdit0FormLatitude0, WinAddEdit0FormLongitude0}
+        For Each field In {WinAddEdit0FormGMT0, WinAddEdit0FormSee0, WinAddEdit0FormLatitude0, WinAddEdit0FormLongitude0,
+                           WinAddEdit0FormRunL10, WinAddEdit0FormRunL20, WinAddEdit0FormRunL30, WinAddEdit0FormRunL40, WinAddEdit0FormRunL50}
             field.AllowedChars = "0123456789.+-"
         Next
         Lay(WinAddEdit0WinAddEdit0, WinAddEdit0ButtonAddEdit0, 335, 310, 120, 30, "Добавить")
