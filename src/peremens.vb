@@ -52,6 +52,11 @@ Public Module peremens
         Return put.Replace("\"c, Path.DirectorySeparatorChar)
     End Function
 
+    ''' <summary>Opens a web address in the user's browser; off Windows through the desktop's opener, xdg-open.</summary>
+    Public Sub OpenLink(link As String)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then Process.Start(link) Else Process.Start("xdg-open", link)
+    End Sub
+
 End Module
 
 ''' <summary>

@@ -118,7 +118,7 @@ Public Class runRT
     Public InternetLink As String = "Нет"
 
     Public Sub GoInternetLink(link As String)
-        Process.Start(link)
+        OpenLink(link)
     End Sub
 End Class
 
@@ -137,6 +137,6 @@ Public Class runLLb
 
     ''' <summary>Opens the given link, or with Nothing the label's own.</summary>
     Public Sub GoInternetLink(link As String)
-        Process.Start(If(link, CStr(Links(0).LinkData)))
+        OpenLink(If(link, CStr(Links(0).LinkData)))
     End Sub
 End Class

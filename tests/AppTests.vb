@@ -17,6 +17,16 @@ Public Class AppTests
             WinMain0FormCountry0, WinMain0FormCity0, WinMain0FormCoord0, WinMain0TextRunN10, WinMain0TextRunL10, WinMain0TextRunM10, WinMain0TextRunN40}.Select(Function(l) l.Text)))
     End Function
 
+    ''' <summary>Puts a program first on PATH that writes its arguments to the file it returns.</summary>
+    Private Shared Function Recorder(program As String) As String
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim opened = Path.Combine(folder, "opened")
+        File.WriteAllText(Path.Combine(folder, program), "#!/bin/sh" & vbLf & "echo ""$@"" > " & opened & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(folder, program)).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", folder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Return opened
+    End Function
+
     ''' <summary>Answers the next request through the proxy with the status and body given.</summary>
     Private Shared Sub ServeOnce(status As String, body As String)
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
@@ -165,14 +175,19 @@ Public Class AppTests
 
     <Fact>
     Public Sub Job15_HelpOpensHelpTxtInNotepad()
-        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        Dim opened = Path.Combine(folder, "opened")
-        File.WriteAllText(Path.Combine(folder, "notepad"), "#!/bin/sh" & vbLf & "echo ""$@"" > " & opened & vbLf)
-        Process.Start("chmod", "+x " & Path.Combine(folder, "notepad")).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", folder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Dim opened = Recorder("notepad")
         Run(Sub() CodeAlg.WinMain0MainMenuAboutHelp0.PerformClick())
         WaitFor(Function() File.Exists(opened) AndAlso File.ReadAllText(opened) <> "")
         Assert.Equal("help.txt", File.ReadAllText(opened).Trim())
+    End Sub
+
+    <Fact>
+    Public Sub Job16_AboutSiteLinkOpensInTheDesktopsBrowser()
+        Dim opened = Recorder("xdg-open")
+        Run(Sub() CodeAlg.WinMain0MainMenuAboutAbout0.PerformClick())
+        Run(Sub() WinAbout0LinkSite0_LinkClickedNado(CodeAlg.WinAbout0LinkSite0, New LinkLabelLinkClickedEventArgs(CodeAlg.WinAbout0LinkSite0.Links(0))))
+        WaitFor(Function() File.Exists(opened) AndAlso File.ReadAllText(opened) <> "")
+        Assert.Equal("http://airport-data.example/", File.ReadAllText(opened).Trim())
     End Sub
 
     <Fact>
