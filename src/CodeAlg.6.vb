@@ -51,8 +51,9 @@ Partial Module CodeAlg
                 ' Seconds are what is left of the minutes times 60, also cut, so they are
                 ' truncated rather than rounded.
                 RunProj.GetObjFromUniqName("WinMain.MemSec").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split((ToDouble((ToDouble(RunProj.GetObjFromUniqName("WinMain.Table").Props.Itemvalue(0, 8)) - ToDouble(RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value)) * 60) - ToDouble(RunProj.GetObjFromUniqName("WinMain.MemMin").Props.Value)) * 60, ".", 1)
-                ' The hemisphere is chosen from the sign of the whole degrees alone.
-                If returnBoolean(ToDouble(RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value) >= 0) Then
+                ' The hemisphere is chosen from the sign of the latitude itself, so -0.5 is south
+                ' although its whole degrees read 0.
+                If returnBoolean(ToDouble(RunProj.GetObjFromUniqName("WinMain.Table").Props.Itemvalue(0, 8)) >= 0) Then
                     RunProj.GetObjFromUniqName("WinMain.MemW").Props.Value = RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value & "°" & RunProj.GetObjFromUniqName("WinMain.MemMin").Props.Value & "'" & RunProj.GetObjFromUniqName("WinMain.MemSec").Props.Value & "'' С.Ш."
                 Else
                     ' For negative values the degrees, minutes and seconds all carry the sign, so
@@ -64,7 +65,7 @@ Partial Module CodeAlg
                 RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split(RunProj.GetObjFromUniqName("WinMain.Table").Props.Itemvalue(0, 9), ".", 1)
                 RunProj.GetObjFromUniqName("WinMain.MemMin").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split((ToDouble(RunProj.GetObjFromUniqName("WinMain.Table").Props.Itemvalue(0, 9)) - ToDouble(RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value)) * 60, ".", 1)
                 RunProj.GetObjFromUniqName("WinMain.MemSec").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Split((ToDouble((ToDouble(RunProj.GetObjFromUniqName("WinMain.Table").Props.Itemvalue(0, 9)) - ToDouble(RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value)) * 60) - ToDouble(RunProj.GetObjFromUniqName("WinMain.MemMin").Props.Value)) * 60, ".", 1)
-                If returnBoolean(ToDouble(RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value) >= 0) Then
+                If returnBoolean(ToDouble(RunProj.GetObjFromUniqName("WinMain.Table").Props.Itemvalue(0, 9)) >= 0) Then
                     RunProj.GetObjFromUniqName("WinMain.MemH").Props.Value = RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value & "°" & RunProj.GetObjFromUniqName("WinMain.MemMin").Props.Value & "'" & RunProj.GetObjFromUniqName("WinMain.MemSec").Props.Value & "'' В.Д."
                 Else
                     RunProj.GetObjFromUniqName("WinMain.MemH").Props.Value = Props.Absolute(RunProj.GetObjFromUniqName("WinMain.MemGrad").Props.Value) & "°" & Props.Absolute(RunProj.GetObjFromUniqName("WinMain.MemMin").Props.Value) & "'" & Props.Absolute(RunProj.GetObjFromUniqName("WinMain.MemSec").Props.Value) & "'' З.Д."
