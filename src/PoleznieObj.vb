@@ -13,8 +13,9 @@ Public Class PoleznieObj
         Me.Imya = imya
     End Sub
 
-    ''' <summary>Numbers are written with a point.</summary>
+    ''' <summary>Numbers are written with a point, never as an exponent: the whole part stands before it.</summary>
     Private Shared Function AsText(value As Object) As String
+        If TypeOf value Is Double Then Return CDbl(value).ToString("0.###############", CultureInfo.InvariantCulture)
         Return Convert.ToString(value, CultureInfo.InvariantCulture)
     End Function
 

@@ -153,10 +153,11 @@ Public Class AppTests
         Run(Sub()
                 CodeAlg.WinAddEdit0FormCity0.Text = "Сидней-Маскот"
                 CodeAlg.WinAddEdit0FormRunL10.Text = "3963"
+                CodeAlg.WinAddEdit0FormLatitude0.Text = "-33.95"
                 CodeAlg.WinAddEdit0ButtonAddEdit0.PerformClick()
             End Sub)
         Find(WinMain0RadioFindIATA0, "SYD")
-        Assert.Equal("Кингсфорд Смит|SYD|YSSY|+10|6 м.|Австралия|Сидней-Маскот|33°56'45'' Ю.Ш., 151°10'37'' В.Д.|16R/34L|3963 м.|асфальт|", Card())
+        Assert.Equal("Кингсфорд Смит|SYD|YSSY|+10|6 м.|Австралия|Сидней-Маскот|33°57'0'' Ю.Ш., 151°10'37'' В.Д.|16R/34L|3963 м.|асфальт|", Card())
     End Sub
 
     <Fact>
