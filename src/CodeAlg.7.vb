@@ -107,8 +107,8 @@ Partial Module CodeAlg
             peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Tag = peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Splitwithoutquotes(peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Line(peremens.RunProj.GetObjFromUniqName("WinMain.Текстовый документ1").Props.Text, peremens.RunProj.GetObjFromUniqName("_Полезные объекты._Текст").Props.Indexofline(peremens.RunProj.GetObjFromUniqName("WinMain.Текстовый документ1").Props.Text, "Wind", 1)), " ", 8)
 
             ' Runs after the direction is translated because it appends to that text. The speed is
-            ' multiplied by 0.278 and rounded, so 18 becomes 5.004, shown as "5 м/с".
-            peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text & ", " & Props.Round(peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Tag) * 0.278) & " м/с"
+            ' in MPH, multiplied by 0.447 and rounded, so 18 becomes 8.046, shown as "8 м/с".
+            peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text = peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Text & ", " & Props.Round(peremens.ToDouble(peremens.RunProj.GetObjFromUniqName("WinMain.FormVeter").Props.Tag) * 0.447) & " м/с"
 
             ' Field 9 of the first line containing "EST" is a dot-separated date. It is kept in
             ' Tag so the next line can reorder it.

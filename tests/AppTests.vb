@@ -109,7 +109,7 @@ Public Class AppTests
         ServeOnce("200 OK", Report)
         Find(WinMain0RadioFindIATA0, "SVO")
         WaitFor(Function() WinMain0FormTime0.Text <> "")
-        Assert.Equal("-5°C|-7°C|84%|762 мм. рт.ст.|СЗ, 5 м/с|16.12.2026|14:30 UTC|-12°C", Run(Function() String.Join("|",
+        Assert.Equal("-5°C|-7°C|84%|762 мм. рт.ст.|СЗ, 8 м/с|16.12.2026|14:30 UTC|-12°C", Run(Function() String.Join("|",
             {WinMain0FormTemp0, WinMain0FormTRosy0, CodeAlg.WinMain0FormVla0, CodeAlg.WinMain0FormDavl0, WinMain0FormVeter0, WinMain0FormDate0, WinMain0FormTime0, CodeAlg.WinMain0Надпись20}.Select(Function(l) l.Text))))
         Assert.Equal(Report, File.ReadAllText(FullPath("\data\weather.txt")))
         Assert.Equal(Report.Trim(), Run(Function() CodeAlg.WinMain0Текстовый_документ10.Text.Trim()))
