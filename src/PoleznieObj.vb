@@ -13,9 +13,10 @@ Public Class PoleznieObj
         Me.Imya = imya
     End Sub
 
-    ''' <summary>Numbers are written with a point, never as an exponent: the whole part stands before it.</summary>
+    ''' <summary>Numbers are written with a point, never as an exponent, and to 10 decimals, so that a
+    ''' computation's noise (11.99999999999596 for 12, 5E-12 for 0) leaves the whole part as it should be.</summary>
     Private Shared Function AsText(value As Object) As String
-        If TypeOf value Is Double Then Return CDbl(value).ToString("0.###############", CultureInfo.InvariantCulture)
+        If TypeOf value Is Double Then Return CDbl(value).ToString("0.##########", CultureInfo.InvariantCulture)
         Return Convert.ToString(value, CultureInfo.InvariantCulture)
     End Function
 

@@ -69,7 +69,7 @@ Public Class AppTests
         Find(WinMain0RadioFindAirport0, "Галеан")
         Assert.Equal("Галеан|GIG|SBGL|-3|9 м.|Бразилия|Рио-де-Жанейро|22°48'35'' Ю.Ш., 43°15'2'' З.Д.|10/28|4000 м.|асфальт|", Card())
         Find(WinMain0RadioFindAirport0, "Хитроу")
-        Assert.Equal("51°28'11'' С.Ш., 0°27'15'' З.Д.", Run(Function() WinMain0FormCoord0.Text))
+        Assert.Equal("51°28'12'' С.Ш., 0°27'15'' З.Д.", Run(Function() WinMain0FormCoord0.Text))
     End Sub
 
     <Fact>
