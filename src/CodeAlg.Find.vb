@@ -3,7 +3,7 @@ Partial Module CodeAlg
     Sub WinMain0ButtonAirportFind0_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WinMain0ButtonAirportFind0.Click
         ' Clicks are ignored while RunProj.isINITIALIZATED is set.
         If RunProj.isINITIALIZATED Then Return
-        Dim obj As New PropertysSobyt(WinMain0ButtonAirportFind0.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(WinMain0ButtonAirportFind0.MyObj, e, Nothing, "Клик")
         ' An empty search box runs no query and only puts the focus back in the box.
         If returnBoolean(UCase(RunProj.GetObjFromUniqName("WinMain.FormAirportFind").Props.Text) = UCase("")) Then
             RunProj.GetObjFromUniqName("WinMain.FormAirportFind").Props.Focus()
@@ -93,7 +93,7 @@ Partial Module CodeAlg
                 RunProj.GetObjFromUniqName("WinMain.Интернет1").Props.Downloadfile("http://airport-data.example/other/avicode/dataload.php?act=1&a=" & RunProj.GetObjFromUniqName("WinMain.FormCodeICAO").Props.Text, "Нет")
             End If
         End If
-        obj.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
 End Module

@@ -11,7 +11,7 @@ Partial Module CodeAlg
      If RunProj.isINITIALIZATED Then Return
 
 
-     Dim soobt As New PropertysSobyt(WinMain0MainMenuFileTray0.MyObj, e, Nothing, "Клик")
+     Dim Sobyt As New PropertysSobyt(WinMain0MainMenuFileTray0.MyObj, e, Nothing, "Клик")
      '----------------------------------------------------------------------------
      '-----------Redirector-----------------------------------------------
      '---------------------------------------------
@@ -19,7 +19,7 @@ Partial Module CodeAlg
      RunProj.GetObjFromUniqName("WinMain.WinMain").Props.Minimizetotray
 
      '----------------------------------------------------------------------------
-     soobt.Zavershit()
+     Sobyt.Zavershit()
 
     End Sub
 
@@ -28,7 +28,7 @@ Partial Module CodeAlg
      If RunProj.isINITIALIZATED Then Return
 
 
-     Dim soobt As New PropertysSobyt(WinMain0MainMenuFileExit0.MyObj, e, Nothing, "Клик")
+     Dim Sobyt As New PropertysSobyt(WinMain0MainMenuFileExit0.MyObj, e, Nothing, "Клик")
      '----------------------------------------------------------------------------
      '-----------Redirector-----------------------------------------------
      '---------------------------------------------
@@ -36,7 +36,7 @@ Partial Module CodeAlg
      RunProj.GetObjFromUniqName("WinMain.WinMain").Props.Close
 
      '----------------------------------------------------------------------------
-     soobt.Zavershit()
+     Sobyt.Zavershit()
 
     End Sub
 
@@ -47,7 +47,7 @@ Partial Module CodeAlg
 
      ' Every action sits between creating PropertysSobyt and calling Zavershit; keep new actions
      ' inside that pair.
-     Dim soobt As New PropertysSobyt(WinMain0MainMenuEditAdd0.MyObj, e, Nothing, "Клик")
+     Dim Sobyt As New PropertysSobyt(WinMain0MainMenuEditAdd0.MyObj, e, Nothing, "Клик")
      '----------------------------------------------------------------------------
      '-----------Redirector-----------------------------------------------
      '---------------------------------------------
@@ -61,7 +61,7 @@ Partial Module CodeAlg
      RunProj.GetObjFromUniqName("WinAddEdit.WinAddEdit").Props.Text = "Добавление  аэропорта"
 
      '----------------------------------------------------------------------------
-     soobt.Zavershit()
+     Sobyt.Zavershit()
 
     End Sub
 
