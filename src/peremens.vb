@@ -47,9 +47,9 @@ Public Module peremens
 
     ''' <summary>A path that begins with "\" lies under the program's folder; "\" separates folders
     ''' on every system.</summary>
-    Public Function FullPath(put As String) As String
-        If put.StartsWith("\") Then put = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, put.Substring(1))
-        Return put.Replace("\"c, Path.DirectorySeparatorChar)
+    Public Function FullPath(filePath As String) As String
+        If filePath.StartsWith("\") Then filePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, filePath.Substring(1))
+        Return filePath.Replace("\"c, Path.DirectorySeparatorChar)
     End Function
 
     ''' <summary>Opens a web address in the user's browser; off Windows through the desktop's opener, xdg-open.</summary>

@@ -11,8 +11,8 @@ Public Class runI
     ''' <summary>The downloaded file's path.</summary>
     Public Resultquery As String = ""
 
-    ''' <summary>The program passes Zhdat "Нет": the window never waits for the answer.</summary>
-    Public Sub Downloadfile(url As String, Zhdat As String)
+    ''' <summary>The program passes zhdat "Нет": the window never waits for the answer.</summary>
+    Public Sub Downloadfile(url As String, zhdat As String)
         Dim client As New WebClient
         Dim file = Path.GetTempFileName()
         ' WebClient raises DownloadFileCompleted in the synchronization context of the window's thread.

@@ -5,7 +5,7 @@ Public Class runTl
     Inherits DataGridView
     Public ReadOnly Property MyObj As Object = Me
     Public ReadOnly Property Props As runTl = Me
-    Private Rows_ As New DataTable
+    Private Selected As New DataTable
 
     ''' <summary>The program's only kind of base is "access": a file opened by OleDb's Jet provider.</summary>
     Private Shared Function Connect(kind As String, path As String) As OleDbConnection
@@ -18,7 +18,7 @@ Public Class runTl
         Using connection = Connect(kind, path)
             Call New OleDbDataAdapter(sql, connection).Fill(found)
         End Using
-        Rows_ = found
+        Selected = found
         DataSource = found
     End Sub
 
@@ -35,7 +35,7 @@ Public Class runTl
 
     ''' <summary>The cell as text, numbers with a point; "" when there is no such row.</summary>
     Public Function Itemvalue(row As Integer, column As Integer) As String
-        If row >= Rows_.Rows.Count Then Return ""
-        Return Convert.ToString(Rows_.Rows(row)(column), CultureInfo.InvariantCulture)
+        If row >= Selected.Rows.Count Then Return ""
+        Return Convert.ToString(Selected.Rows(row)(column), CultureInfo.InvariantCulture)
     End Function
 End Class
