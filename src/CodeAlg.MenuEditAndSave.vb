@@ -15,7 +15,7 @@ Partial Module CodeAlg
         RunProj.GetObjFromUniqName("WinAddEdit.WinAddEdit").Props.Text = "Правка аэропорта"
         ' Память1 keeps the ID of the airport on the card, whose row the button saves.
         RunProj.GetObjFromUniqName("WinAddEdit.Память1").Props.Value = RunProj.GetObjFromUniqName("WinMain.Table").Props.Itemvalue(0, 0)
-        For n = 1 To 25
+        For n = 1 To PolyaAddEdit.Length
             RunProj.GetObjFromUniqName("WinAddEdit.Form" & PolyaAddEdit(n - 1)).Props.Text = RunProj.GetObjFromUniqName("WinMain.Table").Props.Itemvalue(0, n)
         Next
         Sobyt.Zavershit()
@@ -31,7 +31,7 @@ Partial Module CodeAlg
             values.Add(If(text = "", DBNull.Value, CObj(text)))
         Next
         If returnBoolean(RunProj.GetObjFromUniqName("WinAddEdit.WinAddEdit").Props.Tag = "add") Then
-            RunProj.GetObjFromUniqName("WinMain.Table").Props.SQLqueryinto("access", RunProj.GetObjFromUniqName("WinMain.MemoryBD").Props.Value, "INSERT INTO base (" & String.Join(", ", PolyaAddEdit) & ") VALUES (" & String.Join(", ", Enumerable.Repeat("?", 25)) & ")", values.ToArray())
+            RunProj.GetObjFromUniqName("WinMain.Table").Props.SQLqueryinto("access", RunProj.GetObjFromUniqName("WinMain.MemoryBD").Props.Value, "INSERT INTO base (" & String.Join(", ", PolyaAddEdit) & ") VALUES (" & String.Join(", ", Enumerable.Repeat("?", PolyaAddEdit.Length)) & ")", values.ToArray())
         ElseIf returnBoolean(RunProj.GetObjFromUniqName("WinAddEdit.WinAddEdit").Props.Tag = "edit") Then
             values.Add(RunProj.GetObjFromUniqName("WinAddEdit.Память1").Props.Value)
             RunProj.GetObjFromUniqName("WinMain.Table").Props.SQLqueryinto("access", RunProj.GetObjFromUniqName("WinMain.MemoryBD").Props.Value, "UPDATE base SET " & String.Join(" = ?, ", PolyaAddEdit) & " = ? WHERE ID = ?", values.ToArray())
